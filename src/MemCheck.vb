@@ -234,6 +234,7 @@ Public Class MemCheck
                     ' exited, lands in the Catch and leaves 0, which shows as "-".
                     clsProc = System.Diagnostics.Process.GetProcessById(CInt(clsSetting.WatchPName))
                     setdata5 = clsProc.WorkingSet64
+                    clsProc.Dispose()
                     clsProc = Nothing
                 Catch ex As Exception
                     setdata5 = INIT_DATA

@@ -17,7 +17,9 @@ Namespace My
 
         Public Shadows ReadOnly Property WorkingSet As Long
             Get
-                Return Process.GetCurrentProcess().WorkingSet64
+                Using clsProc As Process = Process.GetCurrentProcess()
+                    Return clsProc.WorkingSet64
+                End Using
             End Get
         End Property
     End Class
