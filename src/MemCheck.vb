@@ -23,15 +23,14 @@ Public Class MemCheck
     Public Shared ReadOnly INIT_DATA_U As ULong  = 0  '初期データ 
 
     ''' <summary>
-    ''' Cached readings. setdata1 is this program's working set, setdata2 is available physical
-    ''' memory, setdata3 is total physical memory, setdata4 is used memory and setdata5 is the
-    ''' watched process's working set.
+    ''' Cached readings, in bytes. myUseMemory is this program's working set and watchPUseMemory is
+    ''' the watched process's.
     ''' </summary>
-    Dim setdata1 As Long
-    Dim setdata2 As ULong
-    Dim setdata3 As ULong
-    Dim setdata4 As ULong
-    Dim setdata5 As Long
+    Dim myUseMemory As Long
+    Dim freeMemory As ULong
+    Dim totalMemory As ULong
+    Dim usedMemory As ULong
+    Dim watchPUseMemory As Long
     '------------------------------------------------------------------------------------------------------------------ 
     ' 関数名     : GetMyUseMemoryData() 
     ' 機能概要   : メモリ使用容量取得 
@@ -164,11 +163,11 @@ Public Class MemCheck
             cmbLoopCnt.Items.Add("60秒周期")
 
             '変数初期化 
-            setdata1 = INIT_DATA
-            setdata2 = INIT_DATA_U
-            setdata3 = INIT_DATA_U
-            setdata4 = INIT_DATA_U
-            setdata5 = INIT_DATA
+            myUseMemory = INIT_DATA
+            freeMemory = INIT_DATA_U
+            totalMemory = INIT_DATA_U
+            usedMemory = INIT_DATA_U
+            watchPUseMemory = INIT_DATA
 
 
             timCount.Enabled = True
@@ -214,17 +213,17 @@ Public Class MemCheck
             timCount.Enabled = False
 
             '使用容量取得 
-            setdata1 = 0
-            GetMyUseMemoryData(setdata1)
+            myUseMemory = 0
+            GetMyUseMemoryData(myUseMemory)
 
             '空き容量取得 
-            setdata2 = My.Computer.Info.AvailablePhysicalMemory
+            freeMemory = My.Computer.Info.AvailablePhysicalMemory
 
             'マシン搭載容量 
-            setdata3 = My.Computer.Info.TotalPhysicalMemory
+            totalMemory = My.Computer.Info.TotalPhysicalMemory
 
             '実使用容量 
-            setdata4 = setdata3 - setdata2
+            usedMemory = totalMemory - freeMemory
 
             'プロセス使用容量取得 
             If clsSetting.WatchPOnOff = True Then
@@ -233,14 +232,14 @@ Public Class MemCheck
                     ' An empty, non-numeric or out-of-Int32-range ID, or a process that has
                     ' exited, lands in the Catch and leaves 0, which shows as "-".
                     clsProc = System.Diagnostics.Process.GetProcessById(CInt(clsSetting.WatchPName))
-                    setdata5 = clsProc.WorkingSet64
+                    watchPUseMemory = clsProc.WorkingSet64
                     clsProc.Dispose()
                     clsProc = Nothing
                 Catch ex As Exception
-                    setdata5 = INIT_DATA
+                    watchPUseMemory = INIT_DATA
                 End Try
             Else
-                setdata5 = INIT_DATA
+                watchPUseMemory = INIT_DATA
             End If
 
             timCount.Enabled = True
@@ -256,30 +255,30 @@ Public Class MemCheck
     Private Sub timDisp_Tick(sender As Object,e As EventArgs) Handles timDisp.Tick
         Try
             '使用容量表示 
-            If setdata1 = INIT_DATA Then
+            If myUseMemory = INIT_DATA Then
                 txtMyUse.Text = "-"
             Else
-                txtMyUse.Text = String.Format("{0:N0}",setdata1)
+                txtMyUse.Text = String.Format("{0:N0}",myUseMemory)
             End If
-            If setdata2 = INIT_DATA_U Then
+            If freeMemory = INIT_DATA_U Then
                 txtFree.Text = "-"
             Else
-                txtFree.Text = String.Format("{0:N0}",setdata2)
+                txtFree.Text = String.Format("{0:N0}",freeMemory)
             End If
-            If setdata3 = INIT_DATA_U Then
+            If totalMemory = INIT_DATA_U Then
                 txtPc.Text = "-"
             Else
-                txtPc.Text = String.Format("{0:N0}",setdata3)
+                txtPc.Text = String.Format("{0:N0}",totalMemory)
             End If
-            If setdata4 = INIT_DATA_U Then
+            If usedMemory = INIT_DATA_U Then
                 txtUse.Text = "-"
             Else
-                txtUse.Text = String.Format("{0:N0}",setdata4)
+                txtUse.Text = String.Format("{0:N0}",usedMemory)
             End If
-            If setdata5 = INIT_DATA Then
+            If watchPUseMemory = INIT_DATA Then
                 txtUse2.Text = "-"
             Else
-                txtUse2.Text = String.Format("{0:N0}",setdata5)
+                txtUse2.Text = String.Format("{0:N0}",watchPUseMemory)
             End If
         Catch ex As Exception
             Throw
@@ -312,9 +311,9 @@ Public Class MemCheck
 
             Dim strMsg As String
             If clsSetting.WatchPOnOff = False Then
-                strMsg = strDate & "," & setdata3 & "," & setdata4 & "," & setdata1 & ",-," & setdata2 & vbCrLf
+                strMsg = strDate & "," & totalMemory & "," & usedMemory & "," & myUseMemory & ",-," & freeMemory & vbCrLf
             Else
-                strMsg = strDate & "," & setdata3 & "," & setdata4 & "," & setdata1 & "," & setdata5 & "," & setdata2 & vbCrLf
+                strMsg = strDate & "," & totalMemory & "," & usedMemory & "," & myUseMemory & "," & watchPUseMemory & "," & freeMemory & vbCrLf
             End If
             Using sw As New IO.StreamWriter(strPath,True,System.Text.Encoding.UTF8)
                 sw.Write(strMsg)
