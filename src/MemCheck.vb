@@ -213,7 +213,7 @@ Public Class MemCheck
             timCount.Enabled = False
 
             '使用容量取得 
-            myUseMemory = 0
+            myUseMemory = INIT_DATA
             GetMyUseMemoryData(myUseMemory)
 
             '空き容量取得 
