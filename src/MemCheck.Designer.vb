@@ -34,7 +34,7 @@ Partial Class MemCheck
         Me.lblFree = New System.Windows.Forms.Label()
         Me.gpbLog = New System.Windows.Forms.GroupBox()
         Me.cmbLoopCnt = New System.Windows.Forms.ComboBox()
-        Me.btlFol = New System.Windows.Forms.Button()
+        Me.btnFol = New System.Windows.Forms.Button()
         Me.txtLog = New System.Windows.Forms.TextBox()
         Me.chkLog = New System.Windows.Forms.CheckBox()
         Me.timCount = New System.Windows.Forms.Timer(Me.components)
@@ -44,7 +44,7 @@ Partial Class MemCheck
         Me.Label1 = New System.Windows.Forms.Label()
         Me.timDisp = New System.Windows.Forms.Timer(Me.components)
         Me.timLog = New System.Windows.Forms.Timer(Me.components)
-        Me.gpbWathP = New System.Windows.Forms.GroupBox()
+        Me.gpbWatchP = New System.Windows.Forms.GroupBox()
         Me.txtWatchP = New System.Windows.Forms.TextBox()
         Me.chkWatchP = New System.Windows.Forms.CheckBox()
         Me.fbdLog = New System.Windows.Forms.FolderBrowserDialog()
@@ -53,7 +53,7 @@ Partial Class MemCheck
         Me.btnSet = New System.Windows.Forms.Button()
         Me.gpbLog.SuspendLayout()
         Me.gpbMem.SuspendLayout()
-        Me.gpbWathP.SuspendLayout()
+        Me.gpbWatchP.SuspendLayout()
         Me.gpbSetting.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -141,7 +141,7 @@ Partial Class MemCheck
         'gpbLog
         '
         Me.gpbLog.Controls.Add(Me.cmbLoopCnt)
-        Me.gpbLog.Controls.Add(Me.btlFol)
+        Me.gpbLog.Controls.Add(Me.btnFol)
         Me.gpbLog.Controls.Add(Me.txtLog)
         Me.gpbLog.Controls.Add(Me.chkLog)
         Me.gpbLog.Font = New System.Drawing.Font("Meiryo UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
@@ -164,15 +164,15 @@ Partial Class MemCheck
         Me.cmbLoopCnt.Size = New System.Drawing.Size(86, 23)
         Me.cmbLoopCnt.TabIndex = 18
         '
-        'btlFol
+        'btnFol
         '
-        Me.btlFol.Location = New System.Drawing.Point(199, 22)
-        Me.btlFol.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
-        Me.btlFol.Name = "btlFol"
-        Me.btlFol.Size = New System.Drawing.Size(89, 23)
-        Me.btlFol.TabIndex = 17
-        Me.btlFol.Text = "フォルダ"
-        Me.btlFol.UseVisualStyleBackColor = True
+        Me.btnFol.Location = New System.Drawing.Point(199, 22)
+        Me.btnFol.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.btnFol.Name = "btnFol"
+        Me.btnFol.Size = New System.Drawing.Size(89, 23)
+        Me.btnFol.TabIndex = 17
+        Me.btnFol.Text = "フォルダ"
+        Me.btnFol.UseVisualStyleBackColor = True
         '
         'txtLog
         '
@@ -257,19 +257,19 @@ Partial Class MemCheck
         'timLog
         '
         '
-        'gpbWathP
+        'gpbWatchP
         '
-        Me.gpbWathP.Controls.Add(Me.txtWatchP)
-        Me.gpbWathP.Controls.Add(Me.chkWatchP)
-        Me.gpbWathP.Font = New System.Drawing.Font("Meiryo UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.gpbWathP.Location = New System.Drawing.Point(15, 95)
-        Me.gpbWathP.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
-        Me.gpbWathP.Name = "gpbWathP"
-        Me.gpbWathP.Padding = New System.Windows.Forms.Padding(3, 4, 3, 4)
-        Me.gpbWathP.Size = New System.Drawing.Size(231, 68)
-        Me.gpbWathP.TabIndex = 19
-        Me.gpbWathP.TabStop = False
-        Me.gpbWathP.Text = "監視プロセス（プロセスID）"
+        Me.gpbWatchP.Controls.Add(Me.txtWatchP)
+        Me.gpbWatchP.Controls.Add(Me.chkWatchP)
+        Me.gpbWatchP.Font = New System.Drawing.Font("Meiryo UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.gpbWatchP.Location = New System.Drawing.Point(15, 95)
+        Me.gpbWatchP.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.gpbWatchP.Name = "gpbWatchP"
+        Me.gpbWatchP.Padding = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.gpbWatchP.Size = New System.Drawing.Size(231, 68)
+        Me.gpbWatchP.TabIndex = 19
+        Me.gpbWatchP.TabStop = False
+        Me.gpbWatchP.Text = "監視プロセス（プロセスID）"
         '
         'txtWatchP
         '
@@ -303,7 +303,7 @@ Partial Class MemCheck
         'gpbSetting
         '
         Me.gpbSetting.Controls.Add(Me.btnSet)
-        Me.gpbSetting.Controls.Add(Me.gpbWathP)
+        Me.gpbSetting.Controls.Add(Me.gpbWatchP)
         Me.gpbSetting.Controls.Add(Me.gpbLog)
         Me.gpbSetting.Location = New System.Drawing.Point(32, 222)
         Me.gpbSetting.Name = "gpbSetting"
@@ -340,8 +340,8 @@ Partial Class MemCheck
         Me.gpbLog.PerformLayout()
         Me.gpbMem.ResumeLayout(False)
         Me.gpbMem.PerformLayout()
-        Me.gpbWathP.ResumeLayout(False)
-        Me.gpbWathP.PerformLayout()
+        Me.gpbWatchP.ResumeLayout(False)
+        Me.gpbWatchP.PerformLayout()
         Me.gpbSetting.ResumeLayout(False)
         Me.ResumeLayout(False)
 
@@ -363,8 +363,8 @@ Partial Class MemCheck
     Friend WithEvents Label1 As Label
     Friend WithEvents timDisp As Timer
     Friend WithEvents timLog As Timer
-    Friend WithEvents btlFol As Button
-    Friend WithEvents gpbWathP As GroupBox
+    Friend WithEvents btnFol As Button
+    Friend WithEvents gpbWatchP As GroupBox
     Friend WithEvents txtWatchP As TextBox
     Friend WithEvents chkWatchP As CheckBox
     Friend WithEvents fbdLog As FolderBrowserDialog

@@ -61,10 +61,10 @@ Public Class MemCheck
 
             btnSet.Enabled = True
             If chkLog.Checked = True Then
-                btlFol.Enabled = True
+                btnFol.Enabled = True
                 cmbLoopCnt.Enabled = True
             Else
-                btlFol.Enabled = False
+                btnFol.Enabled = False
                 cmbLoopCnt.Enabled = False
             End If
 
@@ -350,7 +350,7 @@ Public Class MemCheck
 
     End Sub
 
-    Private Sub btlFol_Click(sender As Object,e As EventArgs) Handles btlFol.Click
+    Private Sub btnFol_Click(sender As Object,e As EventArgs) Handles btnFol.Click
         Try
             fbdLog.Description = "フォルダを指定してください。"
             fbdLog.RootFolder = System.Environment.SpecialFolder.Desktop
@@ -374,11 +374,11 @@ Public Class MemCheck
     Private Sub chkLog_CheckedChanged(sender As Object,e As EventArgs) Handles chkLog.CheckedChanged
         Try
             If chkLog.Checked = True Then
-                btlFol.Enabled = True
+                btnFol.Enabled = True
                 cmbLoopCnt.Enabled = True
             Else
 
-                btlFol.Enabled = False
+                btnFol.Enabled = False
                 cmbLoopCnt.Enabled = False
             End If
         Catch ex As Exception

@@ -84,7 +84,7 @@ Public Class MemCheckTests
         FormDriver.Find(Of CheckBox)(f, "chkLog").Checked = True
         Dim cmbLoopCnt As ComboBox = FormDriver.Find(Of ComboBox)(f, "cmbLoopCnt")
         Assert.True(cmbLoopCnt.Enabled)
-        FormDriver.Find(Of Button)(f, "btlFol").PerformClick()
+        FormDriver.Find(Of Button)(f, "btnFol").PerformClick()
         Dim txtLog As TextBox = FormDriver.Find(Of TextBox)(f, "txtLog")
         Assert.Equal(drv.Folder & "\", txtLog.Text)
         cmbLoopCnt.SelectedIndex = 0
